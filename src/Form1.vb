@@ -154,9 +154,9 @@ Public Class Form1
         txtFolderSearch.Text = GetSetting(My.Application.Info.AssemblyName, "LastSettings", "FolderSearch", "C:\")
         ' Show the form
         Me.Visible = True
-        ' The splash runs on its own thread so that its modal ShowDialog does not block Load.
-        Dim myThread As New System.Threading.Thread(AddressOf Me.ShowSplash)
-        myThread.Start()
+        ' The splash is shown on this thread, before the register dialog: under Mono a second UI
+        ' thread corrupts memory, and a form cannot close itself while another modal form is active.
+        ShowSplash()
         ' btnr is shown only when t.ein is False. btnSearch_Click uses btnr.Visible to decide
         ' whether to run the t checks.
         If Not t.ein Then

@@ -25,11 +25,12 @@ Public Class FormFoundExelFiles
         Else
             Me.Tag = ListBox1.Text
         End If
-        ' Hide, not Close, so the caller can still read Tag.
-        Me.Hide()
+        ' Close ends the dialog without disposing it, so the caller can still read Tag; under Mono,
+        ' only Close enables the caller's form again.
+        Me.Close()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class
