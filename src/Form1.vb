@@ -470,7 +470,7 @@ ByRef nYear As Int32)
         End If
         ' Modified Julian to DMY calculation with an addition of 2415019
         nTemp = nSerialDate + 68569 + 2415019
-        Dim nTemp4 As Int32 = 4 * nTemp / 146097
+        Dim nTemp4 As Int32 = Int(4 * nTemp / 146097)
         nTemp = nTemp - Int((146097 * nTemp4 + 3) / 4)
         Dim nYear0 As Int32 = Int(4000 * (nTemp + 1) / 1461001)
         nTemp = nTemp - Int(1461 * nYear0 / 4) + 31

@@ -34,7 +34,7 @@ Module t
     End Property
 
     ' The settings' name that tfr.btnv stores the licence key under.
-    Private ReadOnly Property NumeSetari() As String
+    Friend ReadOnly Property NumeSetari() As String
         Get
             Return SymmCrypto.e(My.Application.Info.AssemblyName & My.Application.Info.Version.Major.ToString, chi)
         End Get
