@@ -28,49 +28,52 @@ Namespace Excel
                 Return Workbooks.Active
             End Get
         End Property
-
-        ' An item by number (from 1) or by name; Nothing when it is not there.
-        Friend Shared Function FindItem(Of T)(ByVal oList As List(Of T), ByVal Index As Object, ByVal fName As Func(Of T, String)) As T
-            If TypeOf Index Is String Then
-                Return oList.Find(Function(o) String.Equals(fName(o), Index, StringComparison.OrdinalIgnoreCase))
-            ElseIf CInt(Index) >= 1 And CInt(Index) <= oList.Count Then
-                Return oList(CInt(Index) - 1)
-            End If
-            Return Nothing
-        End Function
     End Class
 
-    Public Class Workbooks
+    ''' <summary>
+    ''' Workbooks or sheets: an item by number (from 1) or by name, Nothing when it is not there.
+    ''' </summary>
+    Public Class Items(Of T As Named)
         Implements IEnumerable
-        Private ReadOnly m_Books As New List(Of Workbook)
-        Friend Active As Workbook
+        Protected ReadOnly m_Items As New List(Of T)
+        Friend Active As T
 
-        ''' <summary>A new workbook has one empty sheet and becomes the active one.</summary>
-        Public Function Add() As Workbook
-            Active = New Workbook(Me, "Book" & (m_Books.Count + 1))
-            m_Books.Add(Active)
-            Return Active
-        End Function
-
-        Default Public ReadOnly Property Item(ByVal Index As Object) As Workbook
+        Default Public ReadOnly Property Item(ByVal Index As Object) As T
             Get
-                Return Application.FindItem(m_Books, Index, Function(o) o.Name)
+                If TypeOf Index Is String Then Return m_Items.Find(Function(o) String.Equals(o.Name, Index, StringComparison.OrdinalIgnoreCase))
+                If CInt(Index) >= 1 And CInt(Index) <= m_Items.Count Then Return m_Items(CInt(Index) - 1)
+                Return Nothing
             End Get
         End Property
 
-        Friend Sub Remove(ByVal oBook As Workbook)
-            m_Books.Remove(oBook)
-            If Active Is oBook Then Active = m_Books.LastOrDefault()
-        End Sub
-
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return m_Books.GetEnumerator()
+            Return m_Items.GetEnumerator()
         End Function
     End Class
 
-    Public Class Workbook
-        Private ReadOnly m_Owner As Workbooks
+    Public MustInherit Class Named
         Public Property Name As String
+    End Class
+
+    Public Class Workbooks
+        Inherits Items(Of Workbook)
+
+        ''' <summary>A new workbook has one empty sheet and becomes the active one.</summary>
+        Public Function Add() As Workbook
+            Active = New Workbook(Me, "Book" & (m_Items.Count + 1))
+            m_Items.Add(Active)
+            Return Active
+        End Function
+
+        Friend Sub Remove(ByVal oBook As Workbook)
+            m_Items.Remove(oBook)
+            If Active Is oBook Then Active = m_Items.LastOrDefault()
+        End Sub
+    End Class
+
+    Public Class Workbook
+        Inherits Named
+        Private ReadOnly m_Owner As Workbooks
         Public Property Path As String = ""
         Public ReadOnly Property Sheets As New Sheets
 
@@ -131,30 +134,18 @@ Namespace Excel
     End Class
 
     Public Class Sheets
-        Implements IEnumerable
-        Private ReadOnly m_Sheets As New List(Of Worksheet)
-        Friend Active As Worksheet
+        Inherits Items(Of Worksheet)
 
         ''' <summary>The new sheet goes before the one given, or last, and becomes the active one.</summary>
         Public Function Add(Optional ByVal Before As Worksheet = Nothing) As Worksheet
-            Active = New Worksheet With {.Name = "Sheet" & (m_Sheets.Count + 1)}
-            m_Sheets.Insert(If(Before Is Nothing, m_Sheets.Count, m_Sheets.IndexOf(Before)), Active)
+            Active = New Worksheet With {.Name = "Sheet" & (m_Items.Count + 1)}
+            m_Items.Insert(If(Before Is Nothing, m_Items.Count, m_Items.IndexOf(Before)), Active)
             Return Active
-        End Function
-
-        Default Public ReadOnly Property Item(ByVal Index As Object) As Worksheet
-            Get
-                Return Application.FindItem(m_Sheets, Index, Function(o) o.Name)
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return m_Sheets.GetEnumerator()
         End Function
     End Class
 
     Public Class Worksheet
-        Public Property Name As String
+        Inherits Named
         Private ReadOnly m_Values As New Dictionary(Of Tuple(Of Integer, Integer), Object)
         Private ReadOnly m_Interiors As New Dictionary(Of Tuple(Of Integer, Integer), Interior)
 
