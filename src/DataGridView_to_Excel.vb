@@ -51,13 +51,12 @@ Module DataGridView_to_Excel
                 System.Math.Max(System.Threading.Interlocked.Increment(r), r - 1)
                 ' Layout: Data
                 Dim rowIndex As Integer = 0
-                ' Stops before the last grid row, which is the empty new-row line when users may
-                ' add rows.
-                Do While rowIndex < dgv.Rows.Count - 1
+                ' Stops at the empty new-row line, the last grid row when users may add rows.
+                Do While rowIndex < dgv.Rows.Count AndAlso Not dgv.Rows(rowIndex).IsNewRow
                     Dim colIndex As Integer = 0
                     Do While colIndex < dgv.Columns.Count
-                        ' Every value is written as text.
-                        ExcelSheet.Cells(r, (colIndex + 1)) = dgv.Rows(rowIndex).Cells(colIndex).Value.ToString
+                        ' Every value is written as text, and an empty cell as an empty text.
+                        ExcelSheet.Cells(r, (colIndex + 1)) = Convert.ToString(dgv.Rows(rowIndex).Cells(colIndex).Value)
                         System.Math.Max(System.Threading.Interlocked.Increment(colIndex), colIndex - 1)
                     Loop
                     System.Math.Max(System.Threading.Interlocked.Increment(r), r - 1)
@@ -72,6 +71,10 @@ Module DataGridView_to_Excel
             ' The workbook is shown unsaved, leaving it to the user to keep or discard.
             ExcelApplication.Visible = True
         Catch ex As Exception
+            ' The error is reported and the workbook written so far is shown, so no hidden Excel
+            ' process is left running.
+            MessageBox.Show("While writing to Excel received error:" & ex.Message, "Export to Excel Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ExcelApplication.Visible = True
         Finally
             ' Releasing every COM reference lets the Excel process exit once the user closes it.
             If Not (ExcelRange Is Nothing) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelRange)

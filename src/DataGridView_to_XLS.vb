@@ -151,6 +151,9 @@ Module DataGridView_to_XLS
 
             Catch ex As Exception
                 CNX.Close()
+                ' A failed export is reported, and the incomplete file is not opened.
+                MsgBox("Cannot write to the Excel file! " & ex.Message)
+                Exit Sub
             Finally
                 CNX.Close()
             End Try
@@ -187,7 +190,7 @@ Module DataGridView_to_XLS
             Return nResult
 
         Catch ex As Exception
-            Return 0
+            Return -1
         Finally
             oConn.Close()
         End Try

@@ -118,7 +118,10 @@ Module DataSet_to_Excel
             _oExcelApp.Visible = True
 
         Catch exError As Exception
-
+            ' The error is reported and the workbook written so far is shown, so no hidden Excel
+            ' process is left running.
+            MessageBox.Show("While writing to Excel received error:" & exError.Message, "Export to Excel Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            _oExcelApp.Visible = True
         Finally
             If _oWorkbooks IsNot Nothing Then
                 System.Runtime.InteropServices.Marshal.ReleaseComObject(_oWorkbooks)

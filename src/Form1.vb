@@ -309,6 +309,7 @@ Public Class Form1
 
             'Set the time the file was last accessed.
             System.IO.File.SetLastAccessTime(filename, newDateTime)
+            Return True
         Else
             Return False
         End If
@@ -344,6 +345,10 @@ Public Class Form1
             bRet = cExcel.GetWorkbookAndActiveSheet(sBook)
             If bRet = False Then
                 MsgBox("Excel file not found! Open the Excel file and try again.")
+                lblStatus.Text = "Ready !"
+                lblStatus.ForeColor = ColorTranslator.FromOle(&HC000)
+                btnExit.Text = "Exit"
+                EnableInterface()
                 Exit Sub  ' Excel file not found
             End If
 
@@ -351,6 +356,10 @@ Public Class Form1
             bRet = cExcel.GetSheet(CShort(txtReadTextSheetNumber.Text), "")
             If bRet = False Then
                 MsgBox("Specified sheet number not found! Check the Excel file and try again.")
+                lblStatus.Text = "Ready !"
+                lblStatus.ForeColor = ColorTranslator.FromOle(&HC000)
+                btnExit.Text = "Exit"
+                EnableInterface()
                 Exit Sub  ' sheet not found
             End If
 
@@ -609,6 +618,8 @@ ByRef nYear As Int32)
                 oRow.Item("Last Access Time") = objFile.LastAccessTime
                 oRow.Item("Creation Time") = objFile.CreationTime
             Catch ex As Exception
+                ' A path that is no readable file, such as a dropped folder, is not listed.
+                dsAllFiles.Tables(0).Rows.Remove(oRow)
             End Try
         Next
     End Sub
@@ -680,6 +691,7 @@ ByRef nYear As Int32)
     ''' btnExit_Click saves the settings and End stops the process.
     ''' </summary>
     Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        e.Cancel = (btnExit.Text = "Cancel")
         btnExit_Click(Nothing, Nothing)
     End Sub
 

@@ -54,7 +54,7 @@ Class clsError
         End If
     End Sub
     ''' <summary>
-    ''' Returns False if ShellExecute returns zero or anything throws.
+    ''' Returns False if ShellExecute returns an error code (32 or less) or anything throws.
     ''' </summary>
     Public Shared Function OpenEmail(Optional ByVal sTo As String = "", Optional ByRef Subject As String = "", Optional ByRef Body As String = "") As Boolean
         ''Standard Mailto Header:   "mailto:<email address>?subject=We%20get%20mail&body=Received%20some%20mail%20today."
@@ -74,18 +74,18 @@ Class clsError
             End If
 
             If Len(Subject) > 0 Then
-                sMailToString = sMailToString & "?subject=" & Subject
+                sMailToString = sMailToString & "?subject=" & Uri.EscapeDataString(Subject)
             End If
 
             If Len(Body) > 0 Then
                 ' The body starts the query with "?" only when there is no subject. For example,
                 ' "a@b" with subject "S" and body "B" gives "mailto:a@b?subject=S&body=B".
                 sMailToString = sMailToString & IIf(Subject = "", "?", "&")
-                sMailToString = sMailToString & "body=" & Body
+                sMailToString = sMailToString & "body=" & Uri.EscapeDataString(Body)
             End If
 
             lRet = ShellExecute(0, "open", sMailToString, Nothing, Nothing, SW_SHOW)
-            Return (lRet <> 0)
+            Return (lRet > 32)
         Catch ex As Exception
             Return False
         End Try

@@ -225,6 +225,7 @@ Class clsExcel
             For i As Integer = lStartAtRow To lLastRowNumber
                 sValuesRead(i) = oMySheet.Range(sColumn & i).Value2
             Next
+            Return True
         End If
     End Function
     Public Sub ColorInterior(ByRef lRow As Integer, ByRef sColumn As String, ByRef iColor As Short)
@@ -311,8 +312,8 @@ Class clsExcel
         Dim PList As Process() = Process.GetProcessesByName("Excel")
         For Each p In PList
             Try
-                p.Close()
                 p.Kill()
+                p.Close()
                 ' Processes that fail to close or be killed are skipped without counting.
                 CloseExcel += 1
             Catch ex As Exception

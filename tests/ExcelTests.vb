@@ -51,7 +51,7 @@ Public Class ExcelTests
         x.oMySheet.Cells(2, 1) = "a"
         x.oMySheet.Cells(4, 3) = "c"
         Dim sRead As String() = Nothing
-        x.ReadColumn("1", sRead, 0, 0)
+        Assert.True(x.ReadColumn("1", sRead, 0, 0))
         Assert.Equal({Nothing, "Path", "a", Nothing, Nothing}, sRead)
         x.ColorInterior(2, 28, 4)
         x.ColorInterior(2, 53, 3)

@@ -75,6 +75,17 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Sub Export_to_Excel_writes_the_header_row_and_reports_the_rows_it_cannot_write()
+        Dim sFolder As String = NewFolder("a.txt", "a")
+        Dim f As Form1 = Searched(sFolder, "*.*", True)
+        Dim sFile As String = Path.Combine(sFolder, "list.xls")
+        Dim sTexts As List(Of String) = Answering(DialogResult.OK, Sub() Raise(f, "btnExportToExcel_Click"), sFile)
+        Assert.StartsWith("Cannot write to the Excel file! ", sTexts.Single())
+        Assert.StartsWith("Path" & vbTab & "File Name" & vbTab, File.ReadAllLines(sFile).Single())
+        Assert.Equal("Exit", f.btnExit.Text)
+    End Sub
+
+    <Fact>
     Sub Excel_day_serials_count_the_29th_of_February_1900()
         Dim f As New Form1
         Dim Converted = Function(iSerial As Integer) As Date

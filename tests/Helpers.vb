@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Drives the program's forms as their controls do, unshown, and answers the message boxes they
 ''' show.
@@ -11,10 +9,10 @@ Module Helpers
     End Sub
 
     ''' <summary>
-    ''' Runs a call, answering each message box it shows and choosing the first workbook in the
-    ''' workbook list; returns the message boxes' texts.
+    ''' Runs a call, answering each message box it shows, choosing the first workbook in the
+    ''' workbook list and saving as sSaveAs in the save dialog; returns the message boxes' texts.
     ''' </summary>
-    Function Answering(ByVal eAnswer As DialogResult, ByVal oCall As Action) As List(Of String)
+    Function Answering(ByVal eAnswer As DialogResult, ByVal oCall As Action, Optional ByVal sSaveAs As String = Nothing) As List(Of String)
         Dim sTexts As New List(Of String)
         Dim oTimer As New Timer With {.Interval = 100}
         AddHandler oTimer.Tick, Sub()
@@ -24,6 +22,11 @@ Module Helpers
                                     Next
                                     For Each oList As FormFoundExelFiles In Application.OpenForms.OfType(Of FormFoundExelFiles).ToList()
                                         oList.ListBox1.SelectedIndex = 0
+                                    Next
+                                    For Each oForm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "DialogForm").ToList()
+                                        Dim oDialog As Object = oForm.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(oForm)
+                                        CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(oDialog), ComboBox).Text = sSaveAs
+                                        CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(oDialog), Button).PerformClick()
                                     Next
                                 End Sub
         oTimer.Start()

@@ -81,8 +81,8 @@ Namespace Business
             Dim sTable As String
 
             If Not BusinessRuleObject Is Nothing Then
-                ' A blank TableName falls back to the first table in the dataset.
-                If TableName.Trim = "" Then
+                ' A blank or unset TableName falls back to the first table in the dataset.
+                If Trim(TableName) = "" Then
                     sTable = ds.Tables(0).ToString
                 Else
                     sTable = TableName

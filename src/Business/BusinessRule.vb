@@ -59,8 +59,11 @@ Namespace Business
                 End If
 
                 typeString = currentRow(tableSrc).GetType().ToString
-                ' Empty strings and Int32 or Decimal zero fail. Any other column type never fails.
+                ' Nulls, empty strings and Int32 or Decimal zero fail. Any other column type never
+                ' fails.
                 Select Case typeString
+                    Case "System.DBNull"
+                        bFailed = True
                     Case "System.String"
                         bFailed = (currentRow(tableSrc).ToString = "")
                     Case "System.Int32"

@@ -137,9 +137,6 @@ Public Class FileBusiness
                 " AND Car600_ID=" & ID6.ToString & _
                 " AND Car700_ID=" & ID7.ToString & _
                 " AND Prod_ID=" & ID8.ToString
-        sSQL = "SELECT * FROM tbIntersect WHERE Car100_ID=94 AND Car200_ID=13192 AND Car300_ID " & _
-            "IS Null AND Car400_ID IS Null AND Car500_ID IS Null " & _
-            "AND Car600_ID IS Null AND Car700_ID IS Null AND Prod_ID IS Null"
         Return GetDataSet(sSQL)
     End Function
 #End Region

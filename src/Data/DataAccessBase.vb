@@ -93,8 +93,8 @@ Namespace Data
                 cmd = New SqlCommand(sSQL, OpenConnection())
                 iResult = cmd.ExecuteNonQuery()
             Catch ex As Exception
-                ' A failed statement returns 0, the same as a statement that touched no rows.
-                iResult = 0
+                ' A failed statement returns -1, which no INSERT, UPDATE or DELETE returns.
+                iResult = -1
             End Try
             Return iResult
         End Function
@@ -175,7 +175,7 @@ Namespace Data
                 i = adapter.Update(ds, ds.Tables(0).ToString())
                 Return i
             Catch ex As Exception
-                Return 0
+                Return -1
             End Try
 
         End Function
@@ -188,7 +188,7 @@ Namespace Data
                 Dim cmd As New OleDbCommand(sSQL, dbConnection)
                 Return cmd.ExecuteNonQuery
             Catch ex As Exception
-                Return 0
+                Return -1
             Finally
                 dbConnection.Close()
             End Try
