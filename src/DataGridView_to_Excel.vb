@@ -35,10 +35,10 @@ Module DataGridView_to_Excel
             cell_value = ExcelSheet.Cells(r, 1)
             cell_value.EntireRow.Font.Bold = True
             ' Layout: Titles --> this row dictates the file structure in the output sheet
-            System.Math.Max(System.Threading.Interlocked.Increment(r), r - 1)
+            r += 1
             If dgv.Rows.Count < 1 Then
                 ExcelSheet.Cells(r, 1) = "<no records>"
-                System.Math.Max(System.Threading.Interlocked.Increment(r), r - 1)
+                r += 1
             Else
                 c = 0
                 Do While c < dgv.Columns.Count
@@ -46,9 +46,9 @@ Module DataGridView_to_Excel
                     ExcelSheet.Cells(r, (c + 1)) = dgv.Columns.Item(c).Name
                     cell_value = ExcelSheet.Cells(r, (c + 1))
                     cell_value.EntireRow.Font.Bold = True
-                    System.Math.Max(System.Threading.Interlocked.Increment(c), c - 1)
+                    c += 1
                 Loop
-                System.Math.Max(System.Threading.Interlocked.Increment(r), r - 1)
+                r += 1
                 ' Layout: Data
                 Dim rowIndex As Integer = 0
                 ' Stops at the empty new-row line, the last grid row when users may add rows.
@@ -57,13 +57,13 @@ Module DataGridView_to_Excel
                     Do While colIndex < dgv.Columns.Count
                         ' Every value is written as text, and an empty cell as an empty text.
                         ExcelSheet.Cells(r, (colIndex + 1)) = Convert.ToString(dgv.Rows(rowIndex).Cells(colIndex).Value)
-                        System.Math.Max(System.Threading.Interlocked.Increment(colIndex), colIndex - 1)
+                        colIndex += 1
                     Loop
-                    System.Math.Max(System.Threading.Interlocked.Increment(r), r - 1)
-                    System.Math.Max(System.Threading.Interlocked.Increment(rowIndex), rowIndex - 1)
+                    r += 1
+                    rowIndex += 1
                 Loop
             End If
-            System.Math.Max(System.Threading.Interlocked.Increment(r), r - 1)
+            r += 1
             Try
             Catch
             End Try

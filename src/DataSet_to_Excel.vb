@@ -64,8 +64,7 @@ Module DataSet_to_Excel
                 oPreviousRange = _oExcelWorkSheet.Cells(nRowPointer, 1)
                 oPreviousRange.EntireRow.Font.Bold = True
 
-                ' This form only adds one to the counter; the Max result is discarded.
-                System.Math.Max(System.Threading.Interlocked.Increment(nRowPointer), nRowPointer - 1)
+                nRowPointer += 1
 
                 '
                 ' Add the column names here
@@ -74,7 +73,7 @@ Module DataSet_to_Excel
                     ' if there are 0 records in the table then just write a message
                     _oExcelWorkSheet.Cells(nRowPointer, 1) = "<no records>"
 
-                    System.Math.Max(System.Threading.Interlocked.Increment(nRowPointer), nRowPointer - 1)
+                    nRowPointer += 1
 
                 Else
 
@@ -89,10 +88,10 @@ Module DataSet_to_Excel
                         oPreviousRange = _oExcelWorkSheet.Cells(nRowPointer, nColumnPointer + 1)
                         oPreviousRange.EntireRow.Font.Bold = True
 
-                        System.Math.Max(System.Threading.Interlocked.Increment(nColumnPointer), nColumnPointer - 1)
+                        nColumnPointer += 1
                     End While
 
-                    System.Math.Max(System.Threading.Interlocked.Increment(nRowPointer), nRowPointer - 1)
+                    nRowPointer += 1
 
                     Dim nRowCounter As Integer = 0
                     While nRowCounter < ds.Tables(nTableCounter).Rows.Count
@@ -100,18 +99,18 @@ Module DataSet_to_Excel
                         While nColumnCounter < ds.Tables(nTableCounter).Columns.Count
                             ' Add the column data
                             _oExcelWorkSheet.Cells(nRowPointer, nColumnCounter + 1) = ds.Tables(nTableCounter).Rows(nRowCounter).Item(nColumnCounter).ToString()
-                            System.Math.Max(System.Threading.Interlocked.Increment(nColumnCounter), nColumnCounter - 1)
+                            nColumnCounter += 1
                         End While
 
-                        System.Math.Max(System.Threading.Interlocked.Increment(nRowPointer), nRowPointer - 1)
+                        nRowPointer += 1
 
-                        System.Math.Max(System.Threading.Interlocked.Increment(nRowCounter), nRowCounter - 1)
+                        nRowCounter += 1
                     End While
                 End If
 
                 ' once you reach this point the excel worksheet is filled with the DataSet information
-                System.Math.Max(System.Threading.Interlocked.Increment(nRowPointer), nRowPointer - 1)
-                System.Math.Max(System.Threading.Interlocked.Increment(nTableCounter), nTableCounter - 1)
+                nRowPointer += 1
+                nTableCounter += 1
             End While
 
             ' The workbook is shown, not saved, so the user decides whether to keep it.
