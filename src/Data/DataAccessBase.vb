@@ -54,7 +54,7 @@ Namespace Data
             ' The adapter is kept on the dataset because SaveDataSet needs its SelectCommand to
             ' generate commands.
             ds.DataAdapter = New SqlDataAdapter(CType(cmd, SqlClient.SqlCommand))
-            ds.DataAdapter.Fill(CType(ds, System.Data.DataSet), tableName)
+            ds.DataAdapter.Fill(ds, tableName)
             Return ds
         End Function
 
@@ -140,7 +140,7 @@ Namespace Data
                 ds = New CDataSet
                 ds.DataAdapter = New OleDbDataAdapter(CType(cmd, OleDb.OleDbCommand))
                 ' Fill opens the closed connection and closes it again afterwards.
-                ds.DataAdapter.Fill(CType(ds, System.Data.DataSet), tableName)
+                ds.DataAdapter.Fill(ds, tableName)
                 Return ds
             Catch ex As Exception
                 ' On failure this returns Nothing, so callers must check before using the dataset.
